@@ -1,0 +1,31 @@
+Imports LMWebCreatorKernelRes10
+Partial Public Class MessagePropertyClass
+  Inherits LMWebCreatorKernelRes10.ClassBasePropertiesObject
+
+  Partial Public Class ObjectPropertyDescriptor
+    Inherits LMWebCreatorKernelRes10.GlobalizedPropertyDescriptor
+
+    Public Sub New(ByRef basePropertyDescriptor As System.ComponentModel.PropertyDescriptor, _object As LMHypKernelWrp10.CLMObject)
+      MyBase.New(basePropertyDescriptor)
+      m_object = _object
+      m_object.GetKernel(m_kernel)
+    End Sub
+    Public Overrides ReadOnly Property IsReadOnly As Boolean
+      Get
+        ' Reads the shared message, not the object passed to the constructor.
+        With MessagePropertyClass.m_message
+          Select Case basePropertyDescriptor.Name
+            Case "AnimationType"
+              If (.m_Target = 2) Then Return True Else Return False
+            Case "Speed"
+              ' Speed is locked for target 2 or when no animation (type 0) is set.
+              If (.m_Target = 2 Or .m_AnimationType = 0) Then Return True Else Return False
+            Case Else
+              ' Other properties keep the wrapped descriptor's editability.
+              Return basePropertyDescriptor.IsReadOnly
+          End Select
+        End With
+      End Get
+    End Property
+  End Class
+End Class
