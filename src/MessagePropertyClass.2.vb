@@ -5,10 +5,18 @@ Partial Public Class MessagePropertyClass
   Partial Public Class ObjectPropertyDescriptor
     Inherits LMWebCreatorKernelRes10.GlobalizedPropertyDescriptor
 
+    Private m_object As LMHypKernelWrp10.CLMObject
+    Private m_kernel As LMHypKernelWrp10.CLMKernel
+
     Public Sub New(ByRef basePropertyDescriptor As System.ComponentModel.PropertyDescriptor, _object As LMHypKernelWrp10.CLMObject)
       MyBase.New(basePropertyDescriptor)
       m_object = _object
       m_object.GetKernel(m_kernel)
+    End Sub
+    Public Overrides Sub SetValue(component As Object, value As Object)
+      ' An edit in the grid makes an undo entry, as every edit in the properties tab does.
+      m_kernel.PushUndoModifyObject(m_object, False)
+      MyBase.SetValue(component, value)
     End Sub
     Public Overrides ReadOnly Property IsReadOnly As Boolean
       Get

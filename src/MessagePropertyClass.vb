@@ -5,7 +5,7 @@ Imports System.Resources
 ''' Property-grid object for one message element. It hides the inherited properties that do not
 ''' apply and offers drop-down lists for target and animation.
 ''' </summary>
-Public Class MessagePropertyClass
+Partial Public Class MessagePropertyClass
     Inherits LMWebCreatorKernelRes10.ClassBasePropertiesObject
 
     ''' <summary>
@@ -105,6 +105,42 @@ Public Class MessagePropertyClass
     ''' Maps an animation code to its localized label. Any code outside 0 to 5 yields the
     ''' literal "0".
     ''' </summary>
+    ''' <summary>
+    ''' The target by its label; a new target rebuilds the animation list.
+    ''' </summary>
+    <TypeConverter(GetType(TargetChoice)), RefreshProperties(RefreshProperties.All)> _
+    Public Property Target() As String
+        Get
+            Return m_TargetChoice(m_message.m_Target)
+        End Get
+        Set(ByVal value As String)
+            m_message.m_Target = Array.IndexOf(m_TargetChoice, value)
+            ResetAnimTypeChoice()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The animation by its label; the code stored is the one at the label's index.
+    ''' </summary>
+    <TypeConverter(GetType(AnimationTypeChoice)), RefreshProperties(RefreshProperties.All)> _
+    Public Property AnimationType() As String
+        Get
+            Return GetAnimListBase(m_message.m_AnimationType)
+        End Get
+        Set(ByVal value As String)
+            m_message.m_AnimationType = CInt(m_animTypeIdx(Array.IndexOf(m_animTypeChoice, value)))
+        End Set
+    End Property
+
+    Public Property Speed() As Integer
+        Get
+            Return m_message.m_Speed
+        End Get
+        Set(ByVal value As Integer)
+            m_message.m_Speed = value
+        End Set
+    End Property
+
     Public Function GetAnimListBase(ByVal idx As Long) As String
         Select Case idx
             Case 0 : Return m_ResMan.GetString("RES_PLAIN_TEXT")

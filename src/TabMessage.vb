@@ -15,6 +15,12 @@ Partial Public Class TabMessage
 #End Region
 
 #Region " Manage init and reset "
+    Public Sub New(ByVal objmanage As OBJMsg, ByVal obj As CLMObject)
+        InitializeComponent()
+        m_message = objmanage
+        m_objwrp = obj
+        m_objwrp.GetKernel(m_kernel)
+    End Sub
 	''' <summary>
 	''' Once done, Init does nothing again; Reset is the way to reload another message.
 	''' </summary>
