@@ -102,10 +102,6 @@ Partial Public Class MessagePropertyClass
     End Class
 
     ''' <summary>
-    ''' Maps an animation code to its localized label. Any code outside 0 to 5 yields the
-    ''' literal "0".
-    ''' </summary>
-    ''' <summary>
     ''' The target by its label; a new target rebuilds the animation list.
     ''' </summary>
     <TypeConverter(GetType(TargetChoice)), RefreshProperties(RefreshProperties.All)> _
@@ -141,6 +137,10 @@ Partial Public Class MessagePropertyClass
         End Set
     End Property
 
+    ''' <summary>
+    ''' Maps an animation code to its localized label. Any code outside 0 to 5 yields the
+    ''' literal "0".
+    ''' </summary>
     Public Function GetAnimListBase(ByVal idx As Long) As String
         Select Case idx
             Case 0 : Return m_ResMan.GetString("RES_PLAIN_TEXT")
