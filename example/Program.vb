@@ -1,6 +1,5 @@
 ' A short host for LMMsg: it creates one message element, loads it from a page file, shows its
 ' properties tab, property grid and drawing, and saves and exports it when the window closes.
-Imports KernFileIO
 Imports LMHypKernelWrp10
 Imports LMMsg
 
