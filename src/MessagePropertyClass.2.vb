@@ -7,10 +7,12 @@ Partial Public Class MessagePropertyClass
 
     Private m_object As LMHypKernelWrp10.CLMObject
     Private m_kernel As LMHypKernelWrp10.CLMKernel
+    Private m_message As OBJMsg
 
-    Public Sub New(ByRef basePropertyDescriptor As System.ComponentModel.PropertyDescriptor, _object As LMHypKernelWrp10.CLMObject)
+    Public Sub New(ByRef basePropertyDescriptor As System.ComponentModel.PropertyDescriptor, _object As LMHypKernelWrp10.CLMObject, message As OBJMsg)
       MyBase.New(basePropertyDescriptor)
       m_object = _object
+      m_message = message
       m_object.GetKernel(m_kernel)
     End Sub
     Public Overrides Sub SetValue(component As Object, value As Object)
@@ -20,8 +22,8 @@ Partial Public Class MessagePropertyClass
     End Sub
     Public Overrides ReadOnly Property IsReadOnly As Boolean
       Get
-        ' Reads the shared message, not the object passed to the constructor.
-        With MessagePropertyClass.m_message
+        ' Reads the message of the grid object that made this descriptor.
+        With m_message
           Select Case basePropertyDescriptor.Name
             Case "AnimationType"
               If (.m_Target = 2) Then Return True Else Return False

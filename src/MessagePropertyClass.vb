@@ -15,8 +15,6 @@ Partial Public Class MessagePropertyClass
     Public Sub New(ByVal objet As LMHypKernelWrp10.CLMObject, ByVal manobjet As KernelManageObject.CLMManageObject)
         SetObjectBase(objet)
 
-        ' m_message is Shared, so every instance sees the manager passed to whichever
-        ' constructor ran last.
         m_message = manobjet
 
         ' Slot positions are the stored m_Target codes: 0 status bar, 1 title bar, 2 message
@@ -34,7 +32,7 @@ Partial Public Class MessagePropertyClass
      ByRef basePropertyDescriptor As System.ComponentModel.PropertyDescriptor, _
      ByVal _object As LMHypKernelWrp10.CLMObject) As System.ComponentModel.PropertyDescriptor
 
-        getPropertyDescriptor = New ObjectPropertyDescriptor(basePropertyDescriptor, _object)
+        getPropertyDescriptor = New ObjectPropertyDescriptor(basePropertyDescriptor, _object, m_message)
     End Function
 
     ''' <summary>
@@ -48,7 +46,7 @@ Partial Public Class MessagePropertyClass
     ''' use m_ResMan.
     ''' </summary>
     Private m_ResMan As New ResourceManager("LMMsg.strings", Me.GetType().Assembly)
-    Public Shared m_message As OBJMsg = Nothing
+    Public m_message As OBJMsg = Nothing
 
     ''' <summary>
     ''' Exclusive standard values make the grid show a closed drop-down, so no free text can be

@@ -107,7 +107,7 @@ Partial Public Class TabMessage
 
     Private Sub radMsgBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radMsgBox.CheckedChanged
 		'according to Reset method, it could not been triggered by reset, we need to set to false
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radMsgBox.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_Target = 2
@@ -115,7 +115,7 @@ Partial Public Class TabMessage
 
     Private Sub radTitleBar_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radTitleBar.CheckedChanged
 		'according to Reset method, it could not been triggered by reset, we need to set to false
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radTitleBar.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_Target = 1
@@ -123,7 +123,7 @@ Partial Public Class TabMessage
 
     Private Sub radStatusBar_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radStatusBar.CheckedChanged
 		'according to Reset method, it could not been triggered by reset, we need to set to false
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radStatusBar.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_Target = 0
@@ -134,42 +134,42 @@ Partial Public Class TabMessage
 #Region " Type "
 
     Private Sub radPlainText_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radPlainText.CheckedChanged
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radPlainText.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_AnimationType = 0
     End Sub
 
     Private Sub radBouncing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radBouncing.CheckedChanged
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radBouncing.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_AnimationType = 1
     End Sub
 
     Private Sub radFlashing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radFlashing.CheckedChanged
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radFlashing.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_AnimationType = 2
     End Sub
 
     Private Sub radMarquee_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radMarquee.CheckedChanged
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radMarquee.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_AnimationType = 3
     End Sub
 
     Private Sub radRtlSlide_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radRtlSlide.CheckedChanged
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radRtlSlide.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_AnimationType = 4
     End Sub
 
     Private Sub radLtrTypewritter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radLtrTypewritter.CheckedChanged
-		If Not m_blnInitDone Then Exit Sub
+		If Not m_blnInitDone OrElse Not radLtrTypewritter.Checked Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         CheckControlContext()
         m_message.m_AnimationType = 5

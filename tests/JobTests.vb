@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Reflection
 Imports LMHypKernelWrp10
 
-' The element's shared state (the tab cache, MessagePropertyClass.m_message) needs one test at a time.
+' The element's shared tab cache needs one test at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>One test for each job, through OBJMsg as the host uses it.</summary>

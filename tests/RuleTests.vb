@@ -42,6 +42,9 @@ Public Class RuleTests
         Dim msg As OBJMsg = JobTests.NewElement()
         Dim propclass As MessagePropertyClass = CType(msg.GetPropertyClass(), MessagePropertyClass)
         Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(propclass)
+        ' A message created later keeps its own settings apart from this grid.
+        Dim later As OBJMsg = JobTests.NewElement() : later.m_Target = 2
+        Assert.False(props("AnimationType").IsReadOnly)
 
         props("Target").SetValue(propclass, "Message box")
         Assert.Equal({"Plain text", "Bouncing", "Flashing"}, propclass.m_animTypeChoice)
@@ -55,6 +58,7 @@ Public Class RuleTests
         Assert.True(props("Speed").IsReadOnly)
         props("AnimationType").SetValue(propclass, "Bouncing")
         Assert.False(props("Speed").IsReadOnly)
+        Assert.Equal({0, 1, 2}, {msg.m_Target, msg.m_AnimationType, later.m_Target})
     End Sub
 
     <Fact>
