@@ -179,10 +179,10 @@ Partial Public Class TabMessage
 
 #Region " Message "
 
-    Private Sub m_message_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMessage.KeyUp
+    Private Sub txtMessage_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMessage.KeyUp
         If e.KeyCode = Keys.Enter Then
             ' Enter commits through the same path as leaving the field.
-            m_message_LostFocus(Nothing, Nothing)
+            txtMessage_LostFocus(Nothing, Nothing)
         End If
         If e.KeyCode = Keys.Escape Then
             ' Escape reverts to the stored text and puts the caret at the end.
@@ -191,7 +191,7 @@ Partial Public Class TabMessage
         End If
     End Sub
 
-    Private Sub m_message_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMessage.LostFocus
+    Private Sub txtMessage_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMessage.LostFocus
         Try
             ' Unchanged text pushes no undo entry.
             If (m_message.m_Message = txtMessage.Text) Then Exit Sub
@@ -228,7 +228,7 @@ Partial Public Class TabMessage
     ''' Speed is committed only when the track bar loses focus, so a whole drag makes one undo
     ''' entry.
     ''' </summary>
-    Private Sub TrackBarSpeed2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarSpeed.LostFocus
+    Private Sub TrackBarSpeed_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarSpeed.LostFocus
 		'according to Reset method, it could not been triggered by reset, we need to set to false
 		If Not m_blnInitDone Then Exit Sub
 
