@@ -241,11 +241,11 @@ Public Class OBJMsg
     Public Overrides Sub CopyFrom(ByVal obj As KernelManageObject.CLMManageObject)
         ' obj must be an OBJMsg or the cast throws. Only the four persisted settings are
         ' copied.
-        Dim personmgr As OBJMsg = CType(obj, OBJMsg)
-        m_Message = personmgr.m_Message
-        m_Target = personmgr.m_Target
-        m_AnimationType = personmgr.m_AnimationType
-        m_Speed = personmgr.m_Speed
+        Dim messagemgr As OBJMsg = CType(obj, OBJMsg)
+        m_Message = messagemgr.m_Message
+        m_Target = messagemgr.m_Target
+        m_AnimationType = messagemgr.m_AnimationType
+        m_Speed = messagemgr.m_Speed
     End Sub
 
     Public Overrides Sub GetDefaultWH(ByRef w As Integer, ByRef h As Integer)
